@@ -8,8 +8,6 @@ Imports ESRI.ArcGIS.esriSystem
 Imports ESRI.ArcGIS.SystemUI
 
 <ComClass(AreaTool.ClassId, AreaTool.InterfaceId, AreaTool.EventsId)> _
-<ClassInterface(ClassInterfaceType.None)> _
-<Guid("AAA33D09-E123-4464-9130-28F013A8221A")> _
 <ProgId("NavigatorForArcGISDesktop_NAV.AreaTool")> _
 <CLSCompliant(False)> _
 Public NotInheritable Class AreaTool

@@ -8,8 +8,6 @@ Imports ESRI.ArcGIS.esriSystem
 Imports ESRI.ArcGIS.SystemUI
 
 <ComClass(BearingTool.ClassId, BearingTool.InterfaceId, BearingTool.EventsId)> _
-<Guid("0fddb095-2bb5-45d4-88a3-b00d7c2e5e6a")> _
-<ClassInterface(ClassInterfaceType.None)> _
 <ProgId("NavigatorForArcGISDesktop_NAV.BearingTool")> _
 <CLSCompliant(False)> _
 Public NotInheritable Class BearingTool

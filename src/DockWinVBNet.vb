@@ -202,6 +202,15 @@ Partial Public Class DockWinVBNet
         End If
     End Sub   ' End of OnNewOpenDoc
 
+    Private Sub SetupEvents()
+        Dim docEvents As IDocumentEvents_Event = CType(m_mxDocument, IDocumentEvents_Event)
+        AddHandler docEvents.NewDocument, AddressOf OnNewOpenDoc
+        AddHandler docEvents.OpenDocument, AddressOf OnNewOpenDoc
+        AddHandler docEvents.MapsChanged, AddressOf OnMapsChanged
+        AddHandler docEvents.CloseDocument, AddressOf OnMapsClosed
+        AddHandler docEvents.BeforeCloseDocument, AddressOf OnMapsClosing
+    End Sub
+
     Private Sub OnMapsChanged()
 
     End Sub

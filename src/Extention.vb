@@ -130,6 +130,18 @@ Partial Public Class Extention
         WireDeleteItemsEvents()
     End Sub   ' End of OnNewOpenDoc
 
+    Private Sub WireDocumetEvents()
+        Dim docEvents As IDocumentEvents_Event = CType(pMxdoc, IDocumentEvents_Event)
+        AddHandler docEvents.NewDocument, AddressOf OnNewOpenDoc
+        AddHandler docEvents.OpenDocument, AddressOf OnNewOpenDoc
+        AddHandler docEvents.BeforeCloseDocument, AddressOf OnMapsClosing
+    End Sub
+
+    Private Sub WireDeleteItemsEvents()
+        m_ActiveViewEventsItemDeleted = New IActiveViewEvents_ItemDeletedEventHandler(AddressOf OnActiveViewEventsItemDeleted)
+        AddHandler CType(pMap, IActiveViewEvents_Event).ItemDeleted, m_ActiveViewEventsItemDeleted
+    End Sub
+
     Private Function OnMapsClosing() As Boolean
         RemoveHandler CType(pMap, IActiveViewEvents_Event).ItemDeleted, m_ActiveViewEventsItemDeleted
 

@@ -19,13 +19,10 @@ Imports System.Web.HttpUtility
 Imports System.Reflection
 
 ''' <summary>
-''' ClassId, the Guid attribute and the uid in ClearAllTools that unpresses this tool must all hold
-''' the same value.
+''' ClassId and the uid in ClearAllTools that unpresses this tool must hold the same value.
 ''' </summary>
 <ComClass(PanTool.ClassId, PanTool.InterfaceId, PanTool.EventsId)> _
 <CLSCompliant(False)> _
-<Guid("79d1d39f-ce0b-46bd-9bce-40db1c820085")> _
-<ClassInterface(ClassInterfaceType.None)> _
 <ProgId("NavigatorForArcGISDesktop_NAV.PanTool")> _
 Public NotInheritable Class PanTool
     Inherits BaseCommand

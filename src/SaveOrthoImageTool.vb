@@ -13,9 +13,7 @@ Imports ESRI.ArcGIS.esriSystem
 ''' Command that switches the docked imagery viewer to its save-image tool. It is available only
 ''' while the imagery extension is enabled.
 ''' </summary>
-<Guid("775ea8e9-93fb-4ea8-b4d9-25e9657ef4d7"), _
-   ClassInterface(ClassInterfaceType.None), _
-   ComClass(SaveOrthoImageTool.ClassId, SaveOrthoImageTool.InterfaceId, SaveOrthoImageTool.EventsId), _
+<ComClass(SaveOrthoImageTool.ClassId, SaveOrthoImageTool.InterfaceId, SaveOrthoImageTool.EventsId), _
    ProgId("NavigatorForArcGISDesktop_NAV.SaveOrthoImageTool")> _
 Public NotInheritable Class SaveOrthoImageTool
     Inherits BaseCommand

@@ -14,8 +14,6 @@ Imports ESRI.ArcGIS.esriSystem
 ''' imagery tool buttons.
 ''' </summary>
 <ComClass(SearchAddressTool.ClassId, SearchAddressTool.InterfaceId, SearchAddressTool.EventsId), _
- Guid("e3b56016-7c5e-43e7-83f6-14178fa2bc41"), _
- ClassInterface(ClassInterfaceType.None), _
  ProgId("NavigatorForArcGISDesktop_NAV.SearchAddressTool")> _
 Public NotInheritable Class SearchAddressTool
     Inherits BaseCommand

@@ -11,8 +11,7 @@ Imports System.Diagnostics
 ''' Command that opens the settings dialog. It keeps at most one open dialog until settings are
 ''' reported changed.
 ''' </summary>
-<Guid("4CECD3F5-164F-4c36-B4CF-4C459A09C815"), _
-  ComClass("4CECD3F5-164F-4c36-B4CF-4C459A09C815", "240D395B-F9D2-4fe2-B8FC-EBAF17CC5041", "AC6B0C23-7E9C-45c7-8E5C-12673B56EC97")> _
+<ComClass("4CECD3F5-164F-4c36-B4CF-4C459A09C815", "240D395B-F9D2-4fe2-B8FC-EBAF17CC5041", "AC6B0C23-7E9C-45c7-8E5C-12673B56EC97")> _
 Public NotInheritable Class Settings
     Inherits ESRI.ArcGIS.ADF.BaseClasses.BaseCommand
     Private m_pApp As IApplication

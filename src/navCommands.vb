@@ -18,10 +18,10 @@ Imports ESRI.ArcGIS.SystemUI
 
 #Region "Distance Tool"
 ''' <summary>
-''' The GUID here must equal ClassId below, because both tools' ClearAllTools look this command up
-''' by that value.
+''' ClassId below must stay as it is, because both tools' ClearAllTools look this command up by
+''' that value.
 ''' </summary>
-<Guid("65ed2eab-43ff-4eb5-8d46-a44c92476f5a"), ClassInterface(ClassInterfaceType.None), ComClass(DistanceTool.ClassId, DistanceTool.InterfaceId, DistanceTool.EventsId), ProgId("NavigatorForArcGISDesktop_NAV.DistanceTool"), CLSCompliant(False)> _
+<ComClass(DistanceTool.ClassId, DistanceTool.InterfaceId, DistanceTool.EventsId), ProgId("NavigatorForArcGISDesktop_NAV.DistanceTool"), CLSCompliant(False)> _
 Public NotInheritable Class DistanceTool
     Inherits BaseCommand
 
@@ -211,10 +211,9 @@ End Class
 
 #Region "Elevation Tool"
 ''' <summary>
-''' As in DistanceTool, this GUID must equal ClassId and the matching entry in both ClearAllTools
-''' lists.
+''' As in DistanceTool, ClassId must equal the matching entry in both ClearAllTools lists.
 ''' </summary>
-<Guid("3c4debe0-bcd9-44dc-b5dd-b2398dba0121"), ClassInterface(ClassInterfaceType.None), ComClass(ElevationTool.ClassId, ElevationTool.InterfaceId, ElevationTool.EventsId), ProgId("NavigatorForArcGISDesktop_NAV.ElevationTool"), CLSCompliant(False)> _
+<ComClass(ElevationTool.ClassId, ElevationTool.InterfaceId, ElevationTool.EventsId), ProgId("NavigatorForArcGISDesktop_NAV.ElevationTool"), CLSCompliant(False)> _
 Public NotInheritable Class ElevationTool
     Inherits BaseCommand
 
