@@ -62,7 +62,7 @@ Namespace ESRI.ArcGIS.Carto
         End Sub
     End Class
 
-    ''' <summary>A layer over one file: its workspace is the file's folder.</summary>
+    ''' <summary>A layer over one file: its workspace is the file's folder, its browse name the file name.</summary>
     Public Class DatasetLayer
         Implements ILayer, IDataset
 
@@ -86,7 +86,8 @@ Namespace ESRI.ArcGIS.Carto
 
         Public ReadOnly Property Workspace As IWorkspace Implements IDataset.Workspace
             Get
-                Return New FolderWorkspace(System.IO.Path.GetDirectoryName(m_path))
+                ' In the Windows form the host gives, with backslashes.
+                Return New FolderWorkspace(System.IO.Path.GetDirectoryName(m_path).Replace("/"c, "\"c))
             End Get
         End Property
     End Class
