@@ -77,4 +77,52 @@ Public Class StartTests
         second.Close()
         app.Shutdown()
     End Sub
+
+    <Fact>
+    Public Sub ViewerWindowFollowsTheDocumentAndStopsTheMetricsOnDestroy()
+        Dim app As ArcMap.ArcMapApplication = Profile.StartArcMap(True)
+        Dim window As DockWinVBNet = app.DockWindowDef
+        Assert.Equal("Jallenex for ArcGIS Desktop", window.Caption)
+        Assert.False(window.m_ShuttingDown)
+        Dim viewer As PictViewForm = window.UserData
+        viewer.AddMetrics("ImageCount")
+        Dim trace As New StringWriter()
+        Dim listener As New TextWriterTraceListener(trace)
+        Diagnostics.Trace.Listeners.Add(listener)
+        Try
+            app.Shutdown()
+        Finally
+            Diagnostics.Trace.Listeners.Remove(listener)
+        End Try
+        Assert.Contains("DockWin MapsClosed", trace.ToString())
+        Assert.Contains("Metrics: ImageCount = 1", trace.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub LogOutIsAnnouncedBeforeTheViewerIsReached()
+        Dim app As ArcMap.ArcMapApplication = Profile.StartArcMap(True)
+        Dim loggedOut As Boolean
+        Dim onLoggedOut As LogOutTool.LoggedOutEventHandler = Sub(sender, e) loggedOut = True
+        AddHandler LogOutTool.LoggedOut, onLoggedOut
+        Try
+            app.Click(app.ToolbarItems.Find(Function(item) TypeOf item.Command Is LogOutTool).Command)
+        Finally
+            RemoveHandler LogOutTool.LoggedOut, onLoggedOut
+        End Try
+        Assert.True(loggedOut)
+        app.Shutdown()
+    End Sub
+
+    <Fact>
+    Public Sub FeedbackOpensTheFeedbackForm()
+        Dim app As ArcMap.ArcMapApplication = Profile.StartArcMap(True)
+        app.Click(app.ToolbarItems.Find(Function(item) TypeOf item.Command Is FeedBackTool).Command)
+        Dim feedback As Form = Nothing
+        For Each form As Form In Application.OpenForms
+            If TypeOf form Is FeedbackForm AndAlso form.Visible Then feedback = form
+        Next
+        Assert.NotNull(feedback)
+        feedback.Close()
+        app.Shutdown()
+    End Sub
 End Class
