@@ -569,7 +569,7 @@ Public Class SettingsForm
             PrintLine(1, LicensePath.Text)
             Dim RegistryPathKey = "Software\Jallenex\ESRI\"
             Dim pKey As RegistryKey
-            pKey = Registry.CurrentUser.OpenSubKey(RegistryPathKey, True)
+            pKey = Registry.CurrentUser.CreateSubKey(RegistryPathKey)
 
 
             If UpdaterOn.Checked = True Then
