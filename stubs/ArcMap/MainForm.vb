@@ -12,7 +12,15 @@ Public Class MainForm
     Private ReadOnly m_buttons As New Dictionary(Of ToolStripButton, ICommand)
     Private ReadOnly m_poll As New Timer() With {.Interval = 250}
 
+    ''' <summary>
+    ''' ArcMap is a native program, so the plug-in finds no managed entry assembly (My.Application.Info
+    ''' then describes the plug-in itself): the host runs in an application domain of its own.
+    ''' </summary>
     Public Shared Sub Main()
+        AppDomain.CreateDomain("ArcMap", Nothing, AppDomain.CurrentDomain.SetupInformation).DoCallBack(AddressOf Run)
+    End Sub
+
+    Private Shared Sub Run()
         Trace.Listeners.Add(New ConsoleTraceListener())
         Application.EnableVisualStyles()
         Application.Run(New MainForm(Assembly.Load("NavigatorForArcGISDesktop_NAV")))
