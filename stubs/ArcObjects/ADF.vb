@@ -90,45 +90,13 @@ Namespace ESRI.ArcGIS.ADF.CATIDs
         End Sub
     End Class
 
-    Public NotInheritable Class MxCommands
-        Private Shared ReadOnly s_category As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1001")
-        Public Shared Sub Register(ByVal regKey As String)
-            s_category.Register(regKey)
-        End Sub
-        Public Shared Sub Unregister(ByVal regKey As String)
-            s_category.Unregister(regKey)
-        End Sub
-    End Class
-
-    Public NotInheritable Class MxCommandBars
-        Private Shared ReadOnly s_category As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1002")
-        Public Shared Sub Register(ByVal regKey As String)
-            s_category.Register(regKey)
-        End Sub
-        Public Shared Sub Unregister(ByVal regKey As String)
-            s_category.Unregister(regKey)
-        End Sub
-    End Class
-
-    Public NotInheritable Class MxDockableWindows
-        Private Shared ReadOnly s_category As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1003")
-        Public Shared Sub Register(ByVal regKey As String)
-            s_category.Register(regKey)
-        End Sub
-        Public Shared Sub Unregister(ByVal regKey As String)
-            s_category.Unregister(regKey)
-        End Sub
-    End Class
-
-    Public NotInheritable Class MxExtension
-        Private Shared ReadOnly s_category As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1004")
-        Public Shared Sub Register(ByVal regKey As String)
-            s_category.Register(regKey)
-        End Sub
-        Public Shared Sub Unregister(ByVal regKey As String)
-            s_category.Unregister(regKey)
-        End Sub
-    End Class
+    ''' <summary>The ArcMap component categories the plug-in registers its classes in.</summary>
+    Public Module ArcMapCategories
+        Public ReadOnly MxCommands As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1001")
+        Public ReadOnly MxCommandBars As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1002")
+        Public ReadOnly MxDockableWindows As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1003")
+        Public ReadOnly MxExtension As New ComponentCategory("0B7B5A6E-1C3D-4E8F-9A21-6D4C3B2A1004")
+    End Module
 
 End Namespace
 
