@@ -3,26 +3,16 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Every test runs in this one collection. The profile folder %AppData%\Jallenex and the key
-''' HKCU\Software\Jallenex that the plug-in writes are removed afterwards when they were not there
-''' before.
+''' Every test runs in this one collection, on the fresh profile (an empty HOME) that the test
+''' command gives it: the folder %AppData%\Jallenex and Mono's registry start empty.
 ''' </summary>
 <CollectionDefinition("Profile")>
 Public Class ProfileCollection
-    Implements ICollectionFixture(Of Profile)
 End Class
 
 Public Class Profile
-    Implements IDisposable
 
     Public Shared ReadOnly Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Jallenex")
-    Private ReadOnly m_folderExisted As Boolean = Directory.Exists(Folder)
-    Private ReadOnly m_keyExisted As Boolean = Registry.CurrentUser.OpenSubKey("Software\Jallenex") IsNot Nothing
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Not m_folderExisted AndAlso Directory.Exists(Folder) Then Directory.Delete(Folder, True)
-        If Not m_keyExisted Then Registry.CurrentUser.DeleteSubKeyTree("Software\Jallenex", False)
-    End Sub
 
     ''' <summary>Shows the form and clicks its named button as a user would.</summary>
     Public Shared Sub ClickButton(ByVal form As Form, ByVal name As String)

@@ -39,7 +39,6 @@ Public Class VendorTests
 
     <Fact>
     Public Sub SettingsSurviveSaveAndLoadAndMoveFromTheOldPath()
-        Registry.CurrentUser.DeleteSubKeyTree("Software\Jallenex\ESRI", False)
         Dim first As New SettingsForm()
         Part(first, "DisplayCompassCkBx").Checked = True
         Part(first, "FeetRbtn").Checked = True
