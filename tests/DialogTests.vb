@@ -55,19 +55,27 @@ Public Class DialogTests
         viewer.AddMetrics("ImageCount")
         viewer.m_optOutMetrics = True
         viewer.AddMetrics("ImageCount")
-        Dim trace As New StringWriter()
-        Dim listener As New TextWriterTraceListener(trace)
-        Diagnostics.Trace.Listeners.Add(listener)
-        Try
-            viewer.m_Metrics.Stop()
-        Finally
-            Diagnostics.Trace.Listeners.Remove(listener)
-        End Try
-        Assert.Contains("Metrics: ImageCount = 2", trace.ToString())
+        Assert.Contains("Metrics: ImageCount = 2", Profile.Traced(AddressOf viewer.m_Metrics.Stop))
         viewer.m_optOutMetrics = False
         viewer.m_Metrics = Nothing
         viewer.AddMetrics("ImageCount")
         viewer.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ViewerSearchGoesToXYAndCountsAndTheCompassFollowsTheSetting()
+        Dim viewer As New PictViewForm()
+        viewer.Show()
+        Dim sent As String = Profile.Traced(Sub()
+                                                viewer.SearchAndLoad(40.25, -75.5, 0)
+                                                SettingsForm.ShowCompass = True
+                                                viewer.SetCompass()
+                                                SettingsForm.ShowCompass = False
+                                                viewer.SetCompass()
+                                            End Sub)
+        Assert.Equal(String.Join(Environment.NewLine, "WebBrowser script: eval ('gotoLocationXY(-75.5,40.25)');", "WebBrowser script: eval ('showCompass()');", "WebBrowser script: eval ('hideCompass()');"), sent.Trim())
+        Assert.Contains("Metrics: ImageCount = 1", Profile.Traced(AddressOf viewer.m_Metrics.Stop))
+        viewer.Close()
     End Sub
 
     <Fact>

@@ -21,6 +21,19 @@ Public Class Profile
         button.PerformClick()
     End Sub
 
+    ''' <summary>What the action writes through Trace.</summary>
+    Public Shared Function Traced(ByVal action As Action) As String
+        Dim trace As New StringWriter()
+        Dim listener As New TextWriterTraceListener(trace)
+        Diagnostics.Trace.Listeners.Add(listener)
+        Try
+            action()
+        Finally
+            Diagnostics.Trace.Listeners.Remove(listener)
+        End Try
+        Return trace.ToString()
+    End Function
+
     ''' <summary>The ArcMap stand-in started on the plug-in, as its start joins them.</summary>
     Public Shared Function StartArcMap(ByVal extensionEnabled As Boolean) As ArcMap.ArcMapApplication
         Dim app As New ArcMap.ArcMapApplication(GetType(Extention).Assembly)

@@ -86,37 +86,68 @@ Public Class StartTests
         Assert.False(window.m_ShuttingDown)
         Dim viewer As PictViewForm = window.UserData
         viewer.AddMetrics("ImageCount")
-        Dim trace As New StringWriter()
-        Dim listener As New TextWriterTraceListener(trace)
-        Diagnostics.Trace.Listeners.Add(listener)
-        Try
-            app.Shutdown()
-        Finally
-            Diagnostics.Trace.Listeners.Remove(listener)
-        End Try
-        Assert.Contains("DockWin MapsClosed", trace.ToString())
-        Assert.Contains("Metrics: ImageCount = 1", trace.ToString())
+        Dim trace As String = Profile.Traced(AddressOf app.Shutdown)
+        Assert.Contains("DockWin MapsClosed", trace)
+        Assert.Contains("Metrics: ImageCount = 1", trace)
+    End Sub
+
+    Private Shared Function Tool(ByVal app As ArcMap.ArcMapApplication, ByVal name As String) As ICommand
+        Return app.ToolbarItems.Find(Function(item) item.Command.GetType().Name = name).Command
+    End Function
+
+    ''' <summary>The toolbar's pressed tools, as ArcMap polls them.</summary>
+    Private Shared Function PressedTools(ByVal app As ArcMap.ArcMapApplication) As String
+        Dim names As New List(Of String)
+        For Each item As ArcMap.ArcMapApplication.ToolbarItem In app.ToolbarItems
+            If item.Command.Checked Then names.Add(item.Command.GetType().Name)
+        Next
+        Return String.Join(" ", names)
+    End Function
+
+    ''' <summary>With Pan pressed, a click on the tool sends its script to the viewer's page and leaves these tools pressed.</summary>
+    <Theory>
+    <InlineData("PanTool", "setTool(""PanTool"")", "PanTool")>
+    <InlineData("DistanceTool", "setTool(""DistanceTool"")", "DistanceTool")>
+    <InlineData("HeightTool", "setTool(""HeightTool"")", "HeightTool")>
+    <InlineData("AreaTool", "setTool(""AreaTool"")", "AreaTool")>
+    <InlineData("ElevationTool", "setTool(""ElevationTool"")", "ElevationTool")>
+    <InlineData("LocationTool", "setTool(""LocationTool"")", "LocationTool")>
+    <InlineData("BearingTool", "setTool(""BearingTool"")", "BearingTool")>
+    <InlineData("ExtractTool", "setTool(""ExtractTool"")", "ExtractTool")>
+    <InlineData("IdentifyTool", "setTool(""QueryTool"")", "PanTool")>
+    <InlineData("SaveOrthoImageTool", "setTool(""SaveImageTool"")", "PanTool")>
+    <InlineData("SearchAddressTool", "setTool(""SearchTool"")", "")>
+    <InlineData("ClearAnnoTool", "clearToolAnnotations()", "PanTool")>
+    Public Sub ViewerToolClickSendsItsScriptAndPressesAsItSays(ByVal name As String, ByVal script As String, ByVal pressed As String)
+        Dim app As ArcMap.ArcMapApplication = Profile.StartArcMap(True)
+        app.Click(Tool(app, "PanTool"))
+        Dim sent As String = Profile.Traced(Sub() app.Click(Tool(app, name)))
+        Assert.Equal("WebBrowser script: eval ('" & script & "');", sent.Trim())
+        Assert.Equal(pressed, PressedTools(app))
+        app.Shutdown()
     End Sub
 
     <Fact>
-    Public Sub LogOutIsAnnouncedBeforeTheViewerIsReached()
+    Public Sub LogOutIsAnnouncedThenSentToTheViewerAndReleasesTheTools()
         Dim app As ArcMap.ArcMapApplication = Profile.StartArcMap(True)
-        Dim loggedOut As Boolean
-        Dim onLoggedOut As LogOutTool.LoggedOutEventHandler = Sub(sender, e) loggedOut = True
+        app.Click(Tool(app, "PanTool"))
+        Dim onLoggedOut As LogOutTool.LoggedOutEventHandler = Sub(sender, e) Diagnostics.Trace.WriteLine("LoggedOut")
         AddHandler LogOutTool.LoggedOut, onLoggedOut
+        Dim sent As String
         Try
-            app.Click(app.ToolbarItems.Find(Function(item) TypeOf item.Command Is LogOutTool).Command)
+            sent = Profile.Traced(Sub() app.Click(Tool(app, "LogOutTool")))
         Finally
             RemoveHandler LogOutTool.LoggedOut, onLoggedOut
         End Try
-        Assert.True(loggedOut)
+        Assert.Equal("LoggedOut" & Environment.NewLine & "WebBrowser script: eval ('logOut(True)');", sent.Trim())
+        Assert.Equal("", PressedTools(app))
         app.Shutdown()
     End Sub
 
     <Fact>
     Public Sub FeedbackOpensTheFeedbackForm()
         Dim app As ArcMap.ArcMapApplication = Profile.StartArcMap(True)
-        app.Click(app.ToolbarItems.Find(Function(item) TypeOf item.Command Is FeedBackTool).Command)
+        app.Click(Tool(app, "FeedBackTool"))
         Dim feedback As Form = Nothing
         For Each form As Form In Application.OpenForms
             If TypeOf form Is FeedbackForm AndAlso form.Visible Then feedback = form
