@@ -26,7 +26,7 @@ Public Class Server
         End Get
     End Property
 
-    ''' <summary>Answers requests one at a time until Stop.</summary>
+    ''' <summary>Answers requests one at a time until Stop; ends quietly however Mono reports the stopped listener.</summary>
     Public Sub Run()
         Try
             Do
@@ -35,7 +35,7 @@ Public Class Server
                 End Using
             Loop
         Catch ex As SocketException
-        Catch ex As ObjectDisposedException
+        Catch ex As InvalidOperationException
         End Try
     End Sub
 
