@@ -24,7 +24,8 @@ Public Class EasyHttp
         End If
         If ContentType <> "" Then
             Request.ContentType = ContentType
-            Request.ContentLength = PostData.Length
+            ' The writer below sends UTF-8, so the length is counted in UTF-8 bytes.
+            Request.ContentLength = System.Text.Encoding.UTF8.GetByteCount(PostData)
         End If
         Dim Response As HttpWebResponse
         Dim Result As String
@@ -43,6 +44,8 @@ Public Class EasyHttp
             Reader = New StreamReader(Response.GetResponseStream())
             Result = Reader.ReadToEnd()
         Catch webEx As WebException
+            ' With no response (no connection, DNS failure, timeout) the WebException itself goes on.
+            If webEx.Response Is Nothing Then Throw
             Reader = New StreamReader(webEx.Response.GetResponseStream())
             Result = Reader.ReadToEnd()
             Throw New Exception(Result)

@@ -258,8 +258,9 @@ Public Class PictViewForm
 
 
     Private Sub IPOLOnlineDW_ImageNavLocationEvent(ByVal x As String, ByVal y As String) Implements IPOLOnlineDW.ImageNavLocationEvent
-        LocalPoint.X = Convert.ToDouble(x)
-        LocalPoint.Y = Convert.ToDouble(y)
+        ' The page sends script numbers, which always use a dot, whatever the user's locale.
+        LocalPoint.X = Convert.ToDouble(x, Globalization.CultureInfo.InvariantCulture)
+        LocalPoint.Y = Convert.ToDouble(y, Globalization.CultureInfo.InvariantCulture)
 
         RaiseEvent LocationEvent(Me, LocalPoint)
     End Sub

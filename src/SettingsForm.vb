@@ -374,11 +374,11 @@ Public Class SettingsForm
             CustomizeTemp = LineInput(1)
             RememberMe = LineInput(1)
             UserID = LineInput(1)
-            UserPassword = LineInput(1)
+            UserPassword = UnprotectSecret(LineInput(1))
             Input(1, Temp)
             CustomizeTemp = LineInput(1)
-            APIKeyTB.Text = LineInput(1)
-            SecretKeyTB.Text = LineInput(1)
+            APIKeyTB.Text = UnprotectSecret(LineInput(1))
+            SecretKeyTB.Text = UnprotectSecret(LineInput(1))
 
             SettingsLoaded = True
 
@@ -582,15 +582,15 @@ Public Class SettingsForm
             If GDalUIMessagesCkbx.Checked = True Then
 
                 PrintLine(1, "1  GDAL UI Messages (0 - Off  1 = On)")
-                pKey.SetValue("VersionWarnings", "1")
+                pKey.SetValue("UIMessages", "1")
 
             Else
                 PrintLine(1, "0  GDAL UI Messages (0 - Off  1 = On)")
-                pKey.SetValue("VersionWarnings", "0")
+                pKey.SetValue("UIMessages", "0")
 
             End If
             PrintLine(1, "1  GDAL Version Warnings (0 - Off  1 = On)")
-            pKey.SetValue("UIMessages", "1")
+            pKey.SetValue("VersionWarnings", "1")
             pKey.Close()
 
 
@@ -623,7 +623,7 @@ Public Class SettingsForm
 
             PrintLine(1, RememberMe)
             PrintLine(1, UserID)
-            PrintLine(1, UserPassword)
+            PrintLine(1, ProtectSecret(UserPassword))
 
             'Pan and Zoom
             'Temp = 0 - Scroll
@@ -641,8 +641,8 @@ Public Class SettingsForm
                     PrintLine(1, "2  Auto Transition")
             End Select
 
-            PrintLine(1, APIKeyTB.Text.Trim)
-            PrintLine(1, SecretKeyTB.Text.Trim)
+            PrintLine(1, ProtectSecret(APIKeyTB.Text.Trim))
+            PrintLine(1, ProtectSecret(SecretKeyTB.Text.Trim))
 
             FileClose(1)
 
@@ -656,6 +656,24 @@ Public Class SettingsForm
 
 
     End Sub
+
+    ''' <summary>
+    ''' The password and keys are kept in the settings file encrypted for the current user
+    ''' (base64 of ProtectedData); an empty value stays empty.
+    ''' </summary>
+    Private Shared Function ProtectSecret(ByVal secret As String) As String
+        If String.IsNullOrEmpty(secret) Then Return ""
+        Return Convert.ToBase64String(Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(secret), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>A line that does not decrypt is a value saved before in plain text, and is read as it stands.</summary>
+    Private Shared Function UnprotectSecret(ByVal line As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(line), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return line
+        End Try
+    End Function
 
     Private Sub isExternalDllPresent()
         Try
@@ -685,6 +703,7 @@ Public Class SettingsForm
             oKey = Registry.LocalMachine.OpenSubKey(sKeyPath, False)
             If Not (oKey Is Nothing) Then
                 bEnableLogging = oKey.GetValue("EnableLog")
+                oKey.Close()
             End If
 
             If bEnableLogging Then

@@ -96,6 +96,7 @@ Public Class DialogTests
         Dim onAddImage As PictViewForm.EnableAddImageEventHandler = Sub(flag) heard.Add("add " & flag)
         Dim onInit As PictViewForm.LoginPageInitEventEventHandler = Sub() heard.Add("init")
         Dim onSubmit As PictViewForm.LoginPageSubmitEventEventHandler = Sub(user, pass, remember) heard.Add("submit " & user & " " & pass & " " & remember)
+        Dim onLocation As PictViewForm.LocationEventEventHandler = Sub(sender, point) heard.Add("location " & (point.X * 100) & " " & (point.Y * 100))
         AddHandler PictViewForm.HaveViewPolygon, onView
         AddHandler PictViewForm.HaveShotPolygon, onShot
         AddHandler PictViewForm.GisQueryEvent, onQuery
@@ -106,6 +107,8 @@ Public Class DialogTests
         AddHandler PictViewForm.EnableAddImage, onAddImage
         AddHandler PictViewForm.LoginPageInitEvent, onInit
         AddHandler PictViewForm.LoginPageSubmitEvent, onSubmit
+        AddHandler PictViewForm.LocationEvent, onLocation
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Try
             viewer.OnHaveViewPolygon()
             viewer.OnHaveShotPolygon()
@@ -117,7 +120,11 @@ Public Class DialogTests
             page.EnableAddImageButton("true")
             page.LoginPageInit()
             page.LoginPageSubmit("ana", "secret", "TRUE")
+            ' The page's numbers use a dot, also where the user's locale writes a comma.
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            page.ImageNavLocationEvent("12.5", "-7.25")
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             RemoveHandler PictViewForm.HaveViewPolygon, onView
             RemoveHandler PictViewForm.HaveShotPolygon, onShot
             RemoveHandler PictViewForm.GisQueryEvent, onQuery
@@ -128,8 +135,9 @@ Public Class DialogTests
             RemoveHandler PictViewForm.EnableAddImage, onAddImage
             RemoveHandler PictViewForm.LoginPageInitEvent, onInit
             RemoveHandler PictViewForm.LoginPageSubmitEvent, onSubmit
+            RemoveHandler PictViewForm.LocationEvent, onLocation
         End Try
-        Assert.Equal({"view", "shot", "query POLYGON((0 0,1 0,1 1))", "loaded", "rotate", "mark", "updated", "add true", "init", "submit ana secret TRUE"}, heard)
+        Assert.Equal({"view", "shot", "query POLYGON((0 0,1 0,1 1))", "loaded", "rotate", "mark", "updated", "add true", "init", "submit ana secret TRUE", "location 1250 -725"}, heard)
         viewer.Dispose()
     End Sub
 End Class

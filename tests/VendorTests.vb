@@ -48,12 +48,19 @@ Public Class VendorTests
         Part(first, "MinorDistanceTxtBx").Text = "50"
         Part(first, "SyncDropDown").SelectedIndex = 5
         Part(first, "LicensePath").Text = "/opt/licence.plf"
+        Part(first, "APIKeyTB").Text = "api-key-1"
+        Part(first, "SecretKeyTB").Text = "secret-key-2"
+        SettingsForm.UserPassword = "password-3"
         first.SavePictSettings()
         ' The two colour lines, major then minor, both hold the default #000000.
         Dim saved As String = File.ReadAllText(m_settingsFile)
         Dim at As Integer = saved.IndexOf("#000000")
         saved = saved.Substring(0, at) & "#FF0000" & saved.Substring(at + 7).Replace("#000000", "#00FF00")
         File.WriteAllText(m_settingsFile, saved)
+        ' The password and keys are not kept in plain text.
+        Assert.DoesNotContain("api-key-1", saved)
+        Assert.DoesNotContain("secret-key-2", saved)
+        Assert.DoesNotContain("password-3", saved)
         Assert.Equal("1", Registry.CurrentUser.OpenSubKey("Software\Jallenex\ESRI").GetValue("UIMessages"))
 
         Dim oldFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
@@ -61,7 +68,11 @@ Public Class VendorTests
         Dim oldFile As String = Path.Combine(oldFolder, "PictImgNavViewerSettings.txt")
         Directory.CreateDirectory(oldFolder)
         File.Move(m_settingsFile, oldFile)
+        SettingsForm.UserPassword = Nothing
         Dim second As New SettingsForm()
+        Assert.Equal("password-3", SettingsForm.UserPassword)
+        Assert.Equal("api-key-1", Part(second, "APIKeyTB").Text)
+        Assert.Equal("secret-key-2", Part(second, "SecretKeyTB").Text)
         Assert.False(File.Exists(oldFile))
         If Not oldFolderExisted Then Directory.Delete(oldFolder)
         Assert.True(Part(second, "DisplayCompassCkBx").Checked)
@@ -134,8 +145,13 @@ Public Class VendorTests
     End Sub
 
     <Fact>
-    Public Sub EasyHttpTurnsAnErrorResponseIntoItsMessage()
+    Public Sub EasyHttpPostsUtf8AndPassesOnErrors()
+        Assert.Equal("OK", EasyHttp.Send("http://pol.vendor.example/post", "city=Zürich", EasyHttp.HTTPMethod.HTTP_POST))
+        Assert.Equal("/post city=Zürich", File.ReadAllText(Path.Combine(m_site, "posts.log")).Trim())
         Dim failure As Exception = Assert.Throws(Of Exception)(Sub() EasyHttp.Send("http://pol.vendor.example/pami/missing.txt"))
         Assert.Equal("Not found: /pami/missing.txt", failure.Message)
+        ' With no server there is no response: the WebException itself comes through.
+        m_server.Stop()
+        Assert.Throws(Of WebException)(Sub() EasyHttp.Send("http://pol.vendor.example/pami/missing.txt"))
     End Sub
 End Class
