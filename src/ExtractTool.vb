@@ -106,8 +106,8 @@ Public NotInheritable Class ExtractTool
 		m_pExt = m_application.FindExtensionByName("NavigatorForArcGISDesktop_NAV")
 
 		ClearAllTools()
-		' Must follow ClearAllTools, which would otherwise leave this tool unchecked.
-		m_checked = True
+		' A new tool starts unchecked; only a click checks it.
+		m_checked = False
 	End Sub
 
 

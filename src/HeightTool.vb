@@ -93,9 +93,8 @@ Public NotInheritable Class HeightTool
         m_pMxDoc = CType(m_application.Document, IMxDocument)
         m_pExt = m_application.FindExtensionByName("NavigatorForArcGISDesktop_NAV")
         ClearAllTools()
-        ' This must follow ClearAllTools. That list includes this class's own ID and sets it
-        ' unpressed.
-        m_checked = True
+        ' A new tool starts unpressed; only a click presses it.
+        m_checked = False
 
     End Sub
     Public Overrides Sub OnClick()

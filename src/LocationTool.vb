@@ -108,9 +108,8 @@ Public NotInheritable Class LocationTool
         m_pExt = m_application.FindExtensionByName("NavigatorForArcGISDesktop_NAV")
 
         ClearAllTools()
-        ' Must come after ClearAllTools, which unpresses this command by its own ClassId. This
-        ' command starts pressed.
-        MyBase.m_checked = True
+        ' This command starts unpressed; only a click presses it.
+        MyBase.m_checked = False
 
     End Sub
 

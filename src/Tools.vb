@@ -263,9 +263,9 @@ Public NotInheritable Class IdentifyTool : Inherits BaseCommand
         m_pMxDoc = m_application.Document
         m_pExt = m_application.FindExtensionByName("NavigatorForArcGISDesktop_NAV")
         ' The QueryTool UID in ClearAllTools is this class's own ClassId, so this call also
-        ' unchecks this tool; m_checked must be set after it or the tool would end up unchecked.
+        ' unchecks this tool; a new tool starts unchecked.
         ClearAllTools()
-        m_checked = True
+        m_checked = False
 
 
     End Sub
@@ -281,6 +281,8 @@ Public NotInheritable Class IdentifyTool : Inherits BaseCommand
         ' The page in the browser must be loaded and define a script function setTool, which gets
         ' "QueryTool" as its only argument.
         m_ViewerForm.POLWebBrowser.Document.InvokeScript("setTool", New Object() {"QueryTool"})
+        ClearAllTools()
+        m_checked = True
     End Sub
 
 

@@ -104,9 +104,9 @@ Public NotInheritable Class DistanceTool
         ' Enabled reads only this extension's state, so if the extension is not found the tool
         ' stays disabled.
         m_pExt = CType(m_application.FindExtensionByName("NavigatorForArcGISDesktop_NAV"), IExtensionConfig)
-        ' ClearAllTools also unpresses this tool, so m_checked must be set after it, not before.
+        ' A new tool starts unpressed; only a click presses it.
         ClearAllTools()
-        m_checked = True
+        m_checked = False
     End Sub
 
     Public Overrides Sub OnClick()
@@ -289,9 +289,9 @@ Public NotInheritable Class ElevationTool
         m_pMxDoc = CType(m_application.Document, IMxDocument)
 
         m_pExt = CType(m_application.FindExtensionByName("NavigatorForArcGISDesktop_NAV"), IExtensionConfig)
-        ' Same order rule: ClearAllTools unpresses this tool too, so m_checked is set afterwards.
+        ' As in DistanceTool, a new tool starts unpressed.
         ClearAllTools()
-        m_checked = True
+        m_checked = False
     End Sub
 
     Public Overrides Sub OnClick()

@@ -114,7 +114,7 @@ Public Class StartTests
     <InlineData("LocationTool", "setTool(""LocationTool"")", "LocationTool")>
     <InlineData("BearingTool", "setTool(""BearingTool"")", "BearingTool")>
     <InlineData("ExtractTool", "setTool(""ExtractTool"")", "ExtractTool")>
-    <InlineData("IdentifyTool", "setTool(""QueryTool"")", "PanTool")>
+    <InlineData("IdentifyTool", "setTool(""QueryTool"")", "IdentifyTool")>
     <InlineData("SaveOrthoImageTool", "setTool(""SaveImageTool"")", "PanTool")>
     <InlineData("SearchAddressTool", "setTool(""SearchTool"")", "")>
     <InlineData("ClearAnnoTool", "clearToolAnnotations()", "PanTool")>
@@ -125,6 +125,21 @@ Public Class StartTests
         Assert.Equal("WebBrowser script: eval ('" & script & "');", sent.Trim())
         Assert.Equal(pressed, PressedTools(app))
         app.Shutdown()
+    End Sub
+
+    ''' <summary>A tool that ArcMap creates on its own, as when it is added to a toolbar, shows unpressed.</summary>
+    <Theory>
+    <InlineData(AreaTool.ClassId)>
+    <InlineData(BearingTool.ClassId)>
+    <InlineData(DistanceTool.ClassId)>
+    <InlineData(ElevationTool.ClassId)>
+    <InlineData(HeightTool.ClassId)>
+    <InlineData(LocationTool.ClassId)>
+    <InlineData(ExtractTool.ClassId)>
+    <InlineData(IdentifyTool.ClassId)>
+    Public Sub ToolCreatedOnItsOwnStartsUnpressed(ByVal classId As String)
+        Dim app As New ArcMap.ArcMapApplication(GetType(Extention).Assembly)
+        Assert.False(app.Find(New ESRI.ArcGIS.esriSystem.UIDClass With {.Value = "{" & classId & "}"}).Command.Checked)
     End Sub
 
     <Fact>

@@ -17,7 +17,7 @@ Public Class ArcMapApplication
 
     Private Class CommandItem
         Implements ICommandItem
-        Public Property Command As Object Implements ICommandItem.Command
+        Public Property Command As ICommand Implements ICommandItem.Command
     End Class
 
     Private Class DockableWindow
@@ -71,7 +71,7 @@ Public Class ArcMapApplication
                 Console.WriteLine("ArcMap: no command registered as " & item.ID & "; left off the toolbar")
                 Continue For
             End If
-            Guard(Sub() item.Command = CType(Find(New UIDClass With {.Value = clsid.ToString("B")}).Command, ICommand))
+            Guard(Sub() item.Command = Find(New UIDClass With {.Value = clsid.ToString("B")}).Command)
             If item.Command IsNot Nothing Then ToolbarItems.Add(item)
         Next
         NewDocument()
@@ -165,7 +165,7 @@ Public Class ArcMapApplication
             If t.GUID = clsid AndAlso GetType(ICommand).IsAssignableFrom(t) Then
                 item = New CommandItem With {.Command = Activator.CreateInstance(t)}
                 m_commands(clsid) = item
-                CType(item.Command, ICommand).OnCreate(Me)
+                item.Command.OnCreate(Me)
                 Return item
             End If
         Next

@@ -15,8 +15,7 @@ Namespace ESRI.ArcGIS.Framework
     End Interface
 
     Public Interface ICommandItem
-        ''' <summary>The command object; typed Object so callers can reach its own members.</summary>
-        ReadOnly Property Command As Object
+        ReadOnly Property Command As ESRI.ArcGIS.SystemUI.ICommand
     End Interface
 
     Public Interface ICommandBars
