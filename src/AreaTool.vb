@@ -120,48 +120,48 @@ Public NotInheritable Class AreaTool
         Dim uid As ESRI.ArcGIS.esriSystem.UID = New ESRI.ArcGIS.esriSystem.UIDClass
         uid.Value = "{AAA33D09-E123-4464-9130-28F013A8221A}"
         Dim commandBars As ICommandBars = m_application.Document.CommandBars
-        Dim commandBar As ICommandItem = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        Dim commandItem As ICommandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{0fddb095-2bb5-45d4-88a3-b00d7c2e5e6a}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
 
         uid.Value = "{65ed2eab-43ff-4eb5-8d46-a44c92476f5a}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{3c4debe0-bcd9-44dc-b5dd-b2398dba0121}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{a1759975-44df-46ff-abef-83c7a1ade151}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{e530f465-9f17-4b78-b84d-4369d5d04a4d}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{ffb2288e-11d1-4ccc-a248-d39298464d12}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{79d1d39f-ce0b-46bd-9bce-40db1c820085}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
 
         uid.Value = "{13b89283-6f68-4da8-90dc-85b10a90a4a6}"
         commandBars = m_application.Document.CommandBars
-        commandBar = commandBars.Find(uid, False, False)
-        CObj(commandBar.Command).Pressed(False)
+        commandItem = commandBars.Find(uid, False, False)
+        CObj(commandItem.Command).Pressed(False)
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class CustomMessageBox
 
     End Sub
 
-    Private Sub msglabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles msglabel2.LinkClicked
+    Private Sub msglabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles msglabel2.LinkClicked
         Dim link As String = CStr(e.Link.LinkData)
 
         ' Chooses by the label's text, not the link data: text containing "http" opens the data as

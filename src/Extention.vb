@@ -74,7 +74,7 @@ Partial Public Class Extention
             m_pApp = CType(initializationData, IApplication)
             Try
                 pMxdoc = CType(m_pApp.Document, IMxDocument)
-                WireDocumetEvents()
+                WireDocumentEvents()
             Catch ex As Exception
                 Trace.WriteLine("Startup: " + ex.Message.ToString())
             End Try
@@ -130,7 +130,7 @@ Partial Public Class Extention
         WireDeleteItemsEvents()
     End Sub   ' End of OnNewOpenDoc
 
-    Private Sub WireDocumetEvents()
+    Private Sub WireDocumentEvents()
         Dim docEvents As IDocumentEvents_Event = CType(pMxdoc, IDocumentEvents_Event)
         AddHandler docEvents.NewDocument, AddressOf OnNewOpenDoc
         AddHandler docEvents.OpenDocument, AddressOf OnNewOpenDoc

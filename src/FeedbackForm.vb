@@ -24,20 +24,20 @@ Public Class FeedbackForm
     Private Sub FBSendBn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FBSendBn.Click
         Dim experienceStr As String
         Dim vers As System.OperatingSystem
-        Dim sysInfo, url As String
+        Dim sysInfo, version As String
         Dim selectedType As Object
         Dim response As String
         Dim feedbackStr As New System.Text.StringBuilder
 
         sysInfo = "Windows XP"
-        url = "10.0.3."
+        version = "10.0.3."
 
         vers = System.Environment.OSVersion
         sysInfo = My.Computer.Info.OSFullName
         sysInfo += " " & vers.ServicePack
         sysInfo += " (" & vers.Version.ToString() & ")"
 
-        url = My.Application.Info.Version.ToString()
+        version = My.Application.Info.Version.ToString()
 
         If Not (BugReportRB.Checked Or GenFeedBackRB.Checked Or FeatureReqRB.Checked) Then
             MsgBox(" Please select a Feedback Type ")
@@ -106,7 +106,7 @@ Public Class FeedbackForm
         feedbackStr.Append("&organization=")
         feedbackStr.Append("&version=")
         ' The version has only digits and dots, so it is appended without encoding.
-        feedbackStr.Append(url)
+        feedbackStr.Append(version)
         feedbackStr.Append("&user=")
         feedbackStr.Append(WebUtility.UrlEncode(FBEmailTx.Text))
         'Use the easy http web function to post this

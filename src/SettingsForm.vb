@@ -745,7 +745,7 @@ Public Class SettingsForm
         Dim onlineNumber As Long
         Dim currentNumber As Long
         Dim onlinVerInfo() As String
-        Dim onlinReleaseNotes() As String
+        Dim onlineVersionNumbers() As String
 
 
         ResponseTx.Text = " Checking for Updates... "
@@ -755,12 +755,12 @@ Public Class SettingsForm
             onlineVersion = EasyHttp.Send("http://Updates.vendor.example/Update/ArcMap101NAVVer.txt", "", EasyHttp.HTTPMethod.HTTP_GET, "")
             If onlineVersion IsNot Nothing Then
                 onlinVerInfo = Split(onlineVersion, ",")
-                onlinReleaseNotes = Split(onlinVerInfo(0), ".")
+                onlineVersionNumbers = Split(onlinVerInfo(0), ".")
 
-                If currentMajor = CLng(onlinReleaseNotes(0)) Then
+                If currentMajor = CLng(onlineVersionNumbers(0)) Then
 
                     currentNumber = currentMinor * 10000 + currentBuild * 100 + currentRevision
-                    onlineNumber = CLng(onlinReleaseNotes(1)) * 10000 + CLng(onlinReleaseNotes(2)) * 100 + CLng(onlinReleaseNotes(3))
+                    onlineNumber = CLng(onlineVersionNumbers(1)) * 10000 + CLng(onlineVersionNumbers(2)) * 100 + CLng(onlineVersionNumbers(3))
 
                     If onlineNumber > currentNumber Then
                         ResponseTx.Text = " New version available " & onlineVersion
@@ -786,13 +786,13 @@ Public Class SettingsForm
 
     End Sub
     Public Function CheckForKeyedAuth() As Boolean
-        Dim OnlineVers As String
+        Dim keyedAuthFlag As String
         Dim Startwarehousepath As Object = "http://pol.vendor.example/pami/"
         Try
 
-            OnlineVers = EasyHttp.Send(Startwarehousepath + "ArcMap101KeyedAuth.txt", "", EasyHttp.HTTPMethod.HTTP_GET, "")
+            keyedAuthFlag = EasyHttp.Send(Startwarehousepath + "ArcMap101KeyedAuth.txt", "", EasyHttp.HTTPMethod.HTTP_GET, "")
 
-            If OnlineVers.ToLower = "enablekeyedauthentication" Then
+            If keyedAuthFlag.ToLower = "enablekeyedauthentication" Then
                 Return True
             Else : Return False
             End If

@@ -155,54 +155,54 @@ Public NotInheritable Class DistanceTool
     Private Sub ClearAllTools()
         Dim MyUID As UID
         Dim pBars As ICommandBars
-        Dim pBar As ICommandItem
+        Dim pCmdItem As ICommandItem
 
         MyUID = New UIDClass
         MyUID.Value = "{AAA33D09-E123-4464-9130-28F013A8221A}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
+        pCmdItem = pBars.Find(MyUID, False, False)
         ' With Option Strict Off this call is bound at run time, not checked at compile time.
-        CType(pBar.Command, Object).Pressed(False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{0fddb095-2bb5-45d4-88a3-b00d7c2e5e6a}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{65ed2eab-43ff-4eb5-8d46-a44c92476f5a}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{3c4debe0-bcd9-44dc-b5dd-b2398dba0121}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{a1759975-44df-46ff-abef-83c7a1ade151}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{e530f465-9f17-4b78-b84d-4369d5d04a4d}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{ffb2288e-11d1-4ccc-a248-d39298464d12}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{79d1d39f-ce0b-46bd-9bce-40db1c820085}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{13b89283-6f68-4da8-90dc-85b10a90a4a6}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
     End Sub
 
@@ -337,53 +337,53 @@ Public NotInheritable Class ElevationTool
     Private Sub ClearAllTools()
         Dim MyUID As UID
         Dim pBars As ICommandBars
-        Dim pBar As ICommandItem
+        Dim pCmdItem As ICommandItem
 
         MyUID = New UIDClass
         MyUID.Value = "{AAA33D09-E123-4464-9130-28F013A8221A}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{0fddb095-2bb5-45d4-88a3-b00d7c2e5e6a}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{65ed2eab-43ff-4eb5-8d46-a44c92476f5a}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{3c4debe0-bcd9-44dc-b5dd-b2398dba0121}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{a1759975-44df-46ff-abef-83c7a1ade151}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{e530f465-9f17-4b78-b84d-4369d5d04a4d}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{ffb2288e-11d1-4ccc-a248-d39298464d12}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{79d1d39f-ce0b-46bd-9bce-40db1c820085}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
         MyUID.Value = "{13b89283-6f68-4da8-90dc-85b10a90a4a6}"
         pBars = m_application.Document.CommandBars
-        pBar = pBars.Find(MyUID, False, False)
-        CType(pBar.Command, Object).Pressed(False)
+        pCmdItem = pBars.Find(MyUID, False, False)
+        CType(pCmdItem.Command, Object).Pressed(False)
 
     End Sub
 
