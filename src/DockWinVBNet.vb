@@ -138,8 +138,7 @@ Partial Public Class DockWinVBNet
 
     Public ReadOnly Property Caption() As String Implements IDockableWindowDef.Caption
         Get
-            Dim captionText As String = "Jallenex for ArcGIS Desktop"
-            Return captionText
+            Return "Jallenex for ArcGIS Desktop"
         End Get
     End Property   ' End of Caption
 
@@ -150,7 +149,7 @@ Partial Public Class DockWinVBNet
                 If m_dockWinForm Is Nothing Then
                     m_dockWinForm = New PictViewForm()
                 End If
-                Return CType(m_dockWinForm, Object)
+                Return m_dockWinForm
 
             Catch ex As Exception
                 Return Nothing
@@ -181,8 +180,7 @@ Partial Public Class DockWinVBNet
 
     Public ReadOnly Property Name() As String Implements IDockableWindowDef.Name
         Get
-            Dim windowName As String = "Jallenex for ArcGIS Desktop"
-            Return windowName
+            Return "Jallenex for ArcGIS Desktop"
         End Get
     End Property   ' End of Name
 

@@ -76,7 +76,7 @@ Partial Public Class Extention
                 pMxdoc = CType(m_pApp.Document, IMxDocument)
                 WireDocumentEvents()
             Catch ex As Exception
-                Trace.WriteLine("Startup: " + ex.Message.ToString())
+                Trace.WriteLine("Startup: " + ex.Message)
             End Try
         End If
     End Sub
@@ -96,7 +96,7 @@ Partial Public Class Extention
     ''' Removes layers whose source path contains OCX\PXI and whose file no longer exists.
     ''' </summary>
     Private Sub OnNewOpenDoc()
-        Dim i As Object
+        Dim i As Integer
         Dim nCount As Integer
         Dim path As String
 
@@ -113,19 +113,19 @@ Partial Public Class Extention
             ' unchanged.
             For i = nCount - 1 To 0 Step -1
 
-                path = GetPathForALayer(pMap.Layer(CInt(i)))
+                path = GetPathForALayer(pMap.Layer(i))
 
                 ' The match is case-insensitive because the path is upper-cased first.
                 If path IsNot Nothing AndAlso path.ToUpper().Contains("OCX\PXI") = True Then
                     If System.IO.File.Exists(path) = False Then
-                        pMap.DeleteLayer(pMap.Layer(CInt(i)))
+                        pMap.DeleteLayer(pMap.Layer(i))
                     End If
                 End If
 
             Next
 
         Catch ex As Exception
-            Trace.WriteLine("Layers did not delete" + ex.Message.ToString())
+            Trace.WriteLine("Layers did not delete" + ex.Message)
         End Try
         WireDeleteItemsEvents()
     End Sub   ' End of OnNewOpenDoc
@@ -153,10 +153,9 @@ Partial Public Class Extention
     Private Sub OnActiveViewEventsItemDeleted(ByVal Item As Object)
 
         Dim path As String
-        Dim newItem As Object = Item
         pMap = pMxdoc.FocusMap
 
-        path = GetPathForALayer(CType(newItem, ILayer))
+        path = GetPathForALayer(CType(Item, ILayer))
 
         ' File.Exists returns False for Nothing and AndAlso short-circuits, so the string
         ' calls after it only run on a real path.

@@ -123,12 +123,10 @@ Public NotInheritable Class PanTool
     End Sub
 
     Public Overrides Sub OnClick()
-        Dim guidFrmStr As String
         Dim pFrmUID As UID
         pFrmUID = New UIDClass
         'dockable window dont use the Add_in just the actual guid
-        guidFrmStr = "{B93985CB-2FAF-4422-8A97-B0F5FAE20C5B}"
-        pFrmUID.Value = guidFrmStr
+        pFrmUID.Value = "{B93985CB-2FAF-4422-8A97-B0F5FAE20C5B}"
         m_pDockWin = m_pDockWinMgr.GetDockableWindow(pFrmUID)
         m_ViewerForm = m_pDockWin.UserData
 

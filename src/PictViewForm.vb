@@ -186,24 +186,19 @@ Public Class PictViewForm
     ''' The call returns only after the page answers "true".
     ''' </summary>
     Public Function GetShotPolygon() As String
-        Dim returnval As String
         POLWebBrowser.Document.InvokeScript("GetShotPolygon")
         ' InvokeScript returns Object, and the loop ends only on the exact string "true".
         Do Until POLWebBrowser.Document.InvokeScript("CheckShotPolygon") = "true"
             System.Windows.Forms.Application.DoEvents()
         Loop
-        returnval = POLWebBrowser.Document.InvokeScript("getMyShotPoloygon")
-        Return returnval
+        Return POLWebBrowser.Document.InvokeScript("getMyShotPoloygon")
     End Function
     Public Function GetViewPolygon() As String
-        Dim returnval As String
-
         POLWebBrowser.Document.InvokeScript("GetViewPort")
         Do Until POLWebBrowser.Document.InvokeScript("CheckViewPolygon").ToString = "true"
             System.Windows.Forms.Application.DoEvents()
         Loop
-        returnval = POLWebBrowser.Document.InvokeScript("getMyViewport")
-        Return returnval
+        Return POLWebBrowser.Document.InvokeScript("getMyViewport")
 
     End Function
 

@@ -603,11 +603,11 @@ Public Class SettingsForm
             PrintLine(1, "1  Display street Lines (0 - Off  1 = On)")
             PrintLine(1, "1  Display Jallenex Parcel Layer (0 - Off  1 = On)")
 
-            PrintLine(1, MajorDistanceTxtBx.Text.ToString)
-            PrintLine(1, MinorDistanceTxtBx.Text.ToString)
+            PrintLine(1, MajorDistanceTxtBx.Text)
+            PrintLine(1, MinorDistanceTxtBx.Text)
 
-            PrintLine(1, MajorColor.ToString)
-            PrintLine(1, MinorColor.ToString)
+            PrintLine(1, MajorColor)
+            PrintLine(1, MinorColor)
 
             If SyncMapToImageCkBx.Checked = True Then
                 PrintLine(1, "1  Sync Map To Image. (0 - Off  1 = On)")
@@ -842,7 +842,6 @@ Public Class SettingsForm
         Dim RTemp As String
         Dim GTemp As String
         Dim BTemp As String
-        Dim CTemp As String
 
         RTemp = Hex$(TempColor.R)
 
@@ -858,9 +857,7 @@ Public Class SettingsForm
             BTemp = 0 & BTemp
         End If
 
-        CTemp = "#" & RTemp & GTemp & BTemp
-
-        Return CTemp
+        Return "#" & RTemp & GTemp & BTemp
 
     End Function
 
